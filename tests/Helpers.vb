@@ -1,8 +1,6 @@
 Imports System.IO
 Imports System.Reflection
 
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 ''' <summary>
 ''' Answers the modal windows that a call opens: each message box is recorded and closed with
 ''' MessageReply, each other window is handed to the next of the given replies.
@@ -45,9 +43,9 @@ End Class
 
 Friend Module Helpers
 
-    ''' <summary>Pumps messages until the condition holds, for at most five seconds.</summary>
-    Public Function WaitFor(condition As Func(Of Boolean)) As Boolean
-        Dim limit = Now.AddSeconds(5)
+    ''' <summary>Pumps messages until the condition holds, for at most the given milliseconds.</summary>
+    Public Function WaitFor(condition As Func(Of Boolean), Optional milliseconds As Integer = 5000) As Boolean
+        Dim limit = Now.AddMilliseconds(milliseconds)
         While Not condition() AndAlso Now < limit
             Application.DoEvents()
             Threading.Thread.Sleep(5)
