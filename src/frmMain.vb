@@ -494,10 +494,10 @@ Public Class frmMain
             ' disconnect, so the value cannot change while sampling.
             REQ_SAMPLES = cmbOptions.SelectedIndex + 1      ' the number of samples to take. This will be the average of it
 
-            chData(0).min = -1
-            chData(1).min = -1      ' reset the minimums for the next round
-            chData(1).max = 0
-            chData(0).max = 0
+            chData(0).voltsMin = -1
+            chData(1).voltsMin = -1      ' reset the minimums for the next round
+            chData(1).voltsMax = 0
+            chData(0).voltsMax = 0
 
             ' The jumper boxes are locked while connected because the card address is chosen by
             ' connect. The closeConnection comment notes that changing SK5 while running crashes

@@ -119,4 +119,199 @@ Public Class RecorderTests
         End Try
     End Sub
 
+    ' Channel 1 without attenuation; channel 2 through one 100k resistor over the bypassed 100k
+    ' input, so twice the input voltage. Averages of two samples, every 100 ms.
+    Private Shared Sub TwoChannels(s As Global.voltageRecorder.My.MySettings)
+        s.ch1Text = "Battery"
+        s.ch2Text = "Solar"
+        s.ch2AttenuationMode = channelData.attenuationSetting.SINGLE_RESISTOR
+        s.ch2ByPassResistor = True
+        s.selectedAverageCount = 0
+    End Sub
+
+    ''' <summary>Runs a test on a main window with TwoChannels and a board at card 3, and closes it.</summary>
+    Private Shared Sub WithRecorder(test As Action(Of frmMain, String))
+        Dim board = NewBoard("card 3 | A1 128 | A2 200")
+        Dim f = ShowMain(AddressOf TwoChannels)
+        Try
+            test(f, board)
+        Finally
+            CloseMain(f)
+        End Try
+    End Sub
+
+    Private Shared Function SaveAs(dialog As FileDialog, path As String) As Action(Of Form)
+        Return Sub(form)
+                   Dim field = Function(name As String) GetType(FileDialog).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
+                   CType(field("fileNameComboBox"), ComboBox).Text = path
+                   CType(field("openSaveButton"), Button).PerformClick()
+               End Sub
+    End Function
+
+    Private Shared Function StartRecording(f As frmMain) As String
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".csv")
+        If f.cmdConnect.Text = "Connect" Then f.cmdConnect.PerformClick()
+        Using answers As New ModalAnswers(SaveAs(f.DlgSaveFile, path))
+            f.cmdRecord.PerformClick()
+        End Using
+        Return path
+    End Function
+
+    Private Shared Function StopRecording(f As frmMain) As List(Of String)
+        Using answers As New ModalAnswers() With {.MessageReply = DialogResult.No}
+            f.cmdStop.PerformClick()
+            Return answers.Messages
+        End Using
+    End Function
+
+    Private Shared Function Records(f As frmMain) As Integer
+        Return Val(f.lblLineCount.Text.Replace("Datalog size = ", ""))
+    End Function
+
+    <Fact>
+    Public Sub Connect_AtTheJumpersAddressLocksTheOptions_DisconnectShowsOff()
+        NewBoard("card 2 | A1 128 | A2 200")
+        Dim f = ShowMain(Sub(s) s.jumperSK5 = True)
+        Try
+            f.cmdConnect.PerformClick()
+            Assert.Equal("Disconnect", f.cmdConnect.Text)
+            Assert.False(f.cmbOptions.Enabled OrElse f.chkSK5.Enabled OrElse f.chkSK6.Enabled)
+            Assert.True(WaitFor(Function() f.vm1.Text <> "OFF"))
+
+            f.cmdConnect.PerformClick()
+            Assert.Equal({"Connect", "OFF", "OFF", "OFF", "OFF"}, {f.cmdConnect.Text, f.vm1.Text, f.lblADC1.Text, f.vm2.Text, f.lblADC2.Text})
+            Assert.True(f.cmbOptions.Enabled AndAlso f.chkSK5.Enabled AndAlso f.chkSK6.Enabled)
+
+            f.chkSK5.Checked = False
+            Using answers As New ModalAnswers()
+                f.cmdConnect.PerformClick()
+                Assert.Equal({"Error: K8055 connection failed (card not found? Select jumper configuration)"}, answers.Messages)
+            End Using
+            Assert.Equal("Connect", f.cmdConnect.Text)
+        Finally
+            CloseMain(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LiveMeasurement_ShowsScaledAveragesWithMinAndMax()
+        WithRecorder(Sub(f, board)
+                         f.cmdConnect.PerformClick()
+                         Assert.True(WaitFor(Function() f.lblADC2.Text = "ADC = 200 steps"))
+                         ' 128 steps of 5 V / 255 steps on channel 1; twice 200 steps on channel 2.
+                         Assert.Equal({"2.51 V", "ADC = 128 steps", "Max = 2.51 V", "Min = 2.51 V"}, {f.vm1.Text, f.lblADC1.Text, f.lblMax1.Text, f.lblMin1.Text})
+                         Assert.Equal({"7.843 V", "Max = 7.843 V", "Min = 7.843 V"}, {f.vm2.Text, f.lblMax2.Text, f.lblMin2.Text})
+                         Dim led = f.shape.FillColor
+                         Assert.True(WaitFor(Function() f.shape.FillColor <> led))
+
+                         SetBoardValue(board, "A1", 100)
+                         Assert.True(WaitFor(Function() f.lblADC1.Text = "ADC = 100 steps"))
+                         Assert.Equal({"1.961 V", "Max = 2.51 V", "Min = 1.961 V"}, {f.vm1.Text, f.lblMax1.Text, f.lblMin1.Text})
+
+                         ' A new connection starts a new min and max.
+                         f.cmdConnect.PerformClick()
+                         f.cmdConnect.PerformClick()
+                         Assert.True(WaitFor(Function() f.lblADC1.Text = "ADC = 100 steps"))
+                         Assert.Equal("Max = 1.961 V", f.lblMax1.Text)
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Reset_TakesTheNextAverageAsMinAndMax()
+        WithRecorder(Sub(f, board)
+                         f.cmdConnect.PerformClick()
+                         Assert.True(WaitFor(Function() f.lblADC2.Text = "ADC = 200 steps"))
+                         SetBoardValue(board, "A1", 100)
+                         SetBoardValue(board, "A2", 255)
+                         ClickLink(f.resetMin1)
+                         ClickLink(f.resetMin2)
+                         Assert.True(WaitFor(Function() f.lblMin1.Text = "Min = 1.961 V" AndAlso f.lblMin2.Text = "Min = 10 V"))
+                         Assert.Equal({"Max = 1.961 V", "Max = 10 V"}, {f.lblMax1.Text, f.lblMax2.Text})
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Record_IsRefusedWithoutBoardOrChannels_ThenWritesHeaderAndRows()
+        WithRecorder(Sub(f, board)
+                         Using answers As New ModalAnswers()
+                             f.cmdRecord.PerformClick()
+                             f.cmdConnect.PerformClick()
+                             Channel(f, 0).enable = False
+                             Channel(f, 1).enable = False
+                             f.cmdRecord.PerformClick()
+                             Assert.Equal({"Error: the K8055 card is not connected", "There are no measuring channels active. You need at least one active channel"}, answers.Messages)
+                         End Using
+                         Channel(f, 0).enable = True
+                         Channel(f, 1).enable = True
+
+                         Dim path = StartRecording(f)
+                         Assert.True(WaitFor(Function() Records(f) >= 2))
+                         Using answers As New ModalAnswers()
+                             f.cmdRecord.PerformClick()
+                             Assert.Equal({"Attention: the datalogger is already running"}, answers.Messages)
+                         End Using
+                         StopRecording(f)
+                         Dim lines = IO.File.ReadAllLines(path)
+                         Assert.Equal("TIME,TIME DIFF (ms),A/D VALUE 1 (Battery),A/D VOLTAGE 1 (Battery),A/D VALUE 2 (Solar),A/D VOLTAGE 2 (Solar),REMARK", lines(0))
+                         For Each row In lines.Skip(1)
+                             Assert.Equal({"128", "2.51", "200", "7.843", ""}, row.Split(","c).Skip(2))
+                         Next
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Marker_LandsInOneRowWhileRecording()
+        WithRecorder(Sub(f, board)
+                         f.inpMarker.Text = "heater on"
+                         Using answers As New ModalAnswers()
+                             f.cmdInsert.PerformClick()
+                             Assert.Equal({"Cannot insert data to the log: the datalogger is currently not recording"}, answers.Messages)
+                         End Using
+
+                         Dim path = StartRecording(f)
+                         Assert.True(WaitFor(Function() Records(f) >= 1))
+                         Raise(f.inpMarker, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                         Dim marked = Records(f) + 2
+                         Assert.True(WaitFor(Function() Records(f) >= marked))
+                         StopRecording(f)
+                         Dim remarks = IO.File.ReadAllLines(path).Skip(1).Select(Function(row) row.Split(","c).Last())
+                         Assert.Equal({"heater on"}, remarks.Where(Function(r) r <> ""))
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Stop_ClosesTheCompleteFileAndOffersToOpenIt()
+        WithRecorder(Sub(f, board)
+                         Using answers As New ModalAnswers()
+                             f.cmdStop.PerformClick()
+                             Assert.Equal({"The datalogger is currently not running"}, answers.Messages)
+                         End Using
+                         Dim path = StartRecording(f)
+                         Assert.True(WaitFor(Function() Records(f) >= 2))
+                         Assert.Equal({"Do you want to open the saved CSV file with its default application?"}, StopRecording(f))
+                         Dim written = Records(f)
+                         WaitFor(Function() False, 300)
+                         Assert.Equal(written, Records(f))
+                         Using file = IO.File.Open(path, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None)
+                             Assert.Equal(written + 1, New IO.StreamReader(file).ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length)
+                         End Using
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WhileRecording_ChannelConfigAndCloseAreRefused()
+        WithRecorder(Sub(f, board)
+                         StartRecording(f)
+                         Using answers As New ModalAnswers()
+                             ClickLink(f.cmdSetCh2)
+                             f.Close()
+                             Assert.Equal({"Editing a channel is not possible while the datalogger is recording", "The datalogger is running: you cannot stop the program"}, answers.Messages)
+                         End Using
+                         Assert.True(f.Visible)
+                         Dim written = Records(f)
+                         Assert.True(WaitFor(Function() Records(f) > written))
+                         StopRecording(f)
+                     End Sub)
+    End Sub
+
 End Class
