@@ -222,11 +222,12 @@ Public Class RecorderTests
                          f.cmdConnect.PerformClick()
                          Assert.True(WaitFor(Function() f.lblADC2.Text = "ADC = 200 steps"))
                          SetBoardValue(board, "A1", 100)
-                         SetBoardValue(board, "A2", 255)
+                         SetBoardValue(board, "A2", 100)
+                         Assert.True(WaitFor(Function() f.lblADC1.Text = "ADC = 100 steps" AndAlso f.lblADC2.Text = "ADC = 100 steps"))
                          ClickLink(f.resetMin1)
                          ClickLink(f.resetMin2)
-                         Assert.True(WaitFor(Function() f.lblMin1.Text = "Min = 1.961 V" AndAlso f.lblMin2.Text = "Min = 10 V"))
-                         Assert.Equal({"Max = 1.961 V", "Max = 10 V"}, {f.lblMax1.Text, f.lblMax2.Text})
+                         Assert.True(WaitFor(Function() f.lblMax1.Text = "Max = 1.961 V" AndAlso f.lblMax2.Text = "Max = 3.922 V"))
+                         Assert.Equal({"Min = 1.961 V", "Min = 3.922 V"}, {f.lblMin1.Text, f.lblMin2.Text})
                      End Sub)
     End Sub
 
