@@ -77,7 +77,8 @@ static const char *channel_name(const char *prefix, int channel)
 
 int OpenDevice(int cardAddress)
 {
-    if (!load() || find("card") < 0 || values[find("card")] != cardAddress)
+    int card = load() ? find("card") : -1;
+    if (card < 0 || values[card] != cardAddress)
         return -1;
     return cardAddress;
 }
