@@ -287,10 +287,11 @@ Public Class K8055
 
 
     Public Sub disconnect()
-        ' The count drops only if this instance was connected, but CloseDevice is called either
-        ' way.
-        If _connected Then instanceCount = instanceCount - 1
-        CloseDevice()
+        ' Only the connected instance drops the count and closes the device.
+        If _connected Then
+            instanceCount = instanceCount - 1
+            CloseDevice()
+        End If
         _connected = False
     End Sub
 
@@ -351,8 +352,8 @@ Public Class K8055
 #Region "Analog input functions"
     ' Analog input methods
     Public Function ReadAnalogInput(ByVal channel As Integer)
-        ' Methode wird nur aus dem Cache bedient, wenn alle Events aktiv und Cache aktiviert
-        If _timerEnabled And _cacheEnabled Then
+        ' Methode wird nur aus dem Cache bedient, wenn alle Events aktiv und Cache aktiviert und Init-Status abgeschlossen
+        If _timerEnabled And _cacheEnabled And Not _initState Then
             Return analogInputChannels(channel)
         Else
             Return ReadAnalogChannel(channel)

@@ -22,7 +22,8 @@ Public Class frmChanConfig
     Private Sub cmdOk_Click(sender As Object, e As EventArgs) Handles cmdOk.Click
         Dim R1 As Double
         Dim R2 As Double
-        ' currentConfig must be set before Ok is pressed, or this block fails.
+        ' Shown without a configuration, the dialog keeps the entries in a new one.
+        If currentChannelConfig Is Nothing Then currentChannelConfig = New channelData
         With currentConfig
             If inputValuesAreValid(R1, R2) Then
                 ' Fields are written only after both values parse. On failure the configuration is
@@ -126,12 +127,13 @@ Public Class frmChanConfig
         Dim res As Boolean = True
 
         EP.Clear()
-        If Not Double.TryParse(inpRext1.Text, Rext1) Then
+        ' A field that the attenuation method leaves disabled is not used, so it is not refused.
+        If Not Double.TryParse(inpRext1.Text, Rext1) AndAlso inpRext1.Enabled Then
             res = False
             ' The error icon goes next to the unit label, not the textbox.
             EP.SetError(lblK1, "Invalid value")
         End If
-        If Not Double.TryParse(InpRext2.Text, Rext2) Then
+        If Not Double.TryParse(InpRext2.Text, Rext2) AndAlso InpRext2.Enabled Then
             res = False
             EP.SetError(lblK2, "Invalid value")
         End If

@@ -150,7 +150,7 @@ Public Class frmMain
         chData(ch).AVGcounter += 1        'increase the average counter by one
 
         'check if enough samples were collected
-        Return chData(ch).AVGcounter > REQ_SAMPLES
+        Return chData(ch).AVGcounter >= REQ_SAMPLES
 
     End Function
 
@@ -213,7 +213,7 @@ Public Class frmMain
             For I = 0 To 1
                 If chData(I).enable Then mystr &= delimitIfNecessary(chData(I).ADvalue) & ls & delimitIfNecessary(chData(I).voltsCur) & ls      'get value in steps, and in volts
             Next
-            mystr &= txt        'add the remark
+            mystr &= delimitIfNecessary(txt)        'add the remark
 
             sw.WriteLine(mystr)     'write the complete line to the file
             lineCount += 1      'keep track of the lines written
@@ -223,8 +223,13 @@ Public Class frmMain
         Catch ex As Exception   'error: stop the recorder and notify the user
             messageBox("An error occured during the logging. Logging will be stopped:" & vbCrLf & ex.Message)
             ' Clearing the flag stops the timer from calling writeLogLine again after a write
-            ' error.
+            ' error; the file is closed, keeping what can still be written.
             dataloggerRunning = False
+            Try
+                sw.Close()
+            Catch
+            End Try
+            sw = Nothing
         End Try
     End Sub
 
@@ -320,7 +325,13 @@ Public Class frmMain
 
                 ' This constructor replaces any existing file. The dialog's OverwritePrompt is the
                 ' only confirmation the user gets.
-                sw = New System.IO.StreamWriter(.FileName)      'create the streamwriter that writes the file   
+                Try
+                    sw = New System.IO.StreamWriter(.FileName)      'create the streamwriter that writes the file   
+                Catch ex As Exception   'the file can't be written: the datalogger does not start
+                    dataloggerRunning = False
+                    messageBox("The log file cannot be written:" & vbCrLf & ex.Message)
+                    Exit Sub
+                End Try
                 textToInsert = ""       'clear any pending marker text
                 ' startTicks is the zero point for the elapsed-milliseconds column written by
                 ' writeLogLine.
@@ -473,9 +484,9 @@ Public Class frmMain
         ' Embedded quotes are doubled for CSV. For example, a"b becomes "a""b" once it is wrapped.
         text = text.Replace("""", """""")
 
-        ' Quoting is applied for quotes, commas, or leading or trailing spaces, because a CSV
-        ' reader would otherwise split or trim these fields.
-        If text.Contains("""") Or text.Contains(",") Then
+        ' Quoting is applied for quotes, commas, list separators, or leading or trailing spaces,
+        ' because a CSV reader would otherwise split or trim these fields.
+        If text.Contains("""") Or text.Contains(",") Or text.Contains(Globalization.CultureInfo.CurrentCulture.TextInfo.ListSeparator) Then
             Return """" & text & """"
         ElseIf text.Trim <> text Then
             Return """" & text & """"

@@ -119,6 +119,7 @@ Public Class K8055Tests
         AddHandler polled.digitalInputChanged, Sub(channel, value) events.Add("I" & channel & "=" & value)
         AddHandler polled.readCycleCompleted, Sub() events.Add("cycle")
         WithCard(Sub(card, board)
+                     Assert.Equal(128, card.ReadAnalogInput(1))
                      Assert.True(WaitFor(Function() events.Contains("cycle")))
                      Assert.Equal({"I1=True", "I3=True", "A1=128", "A2=200", "cycle"}, events)
                      events.Clear()

@@ -14,7 +14,10 @@ Public Class RecorderTests
 
     Private Shared Sub CloseMain(f As frmMain)
         If f.cmdConnect.Text = "Disconnect" Then f.cmdConnect.PerformClick()
-        f.Close()
+        ' Answers the refusal that a test left recording would get, so that it fails and doesn't wait.
+        Using answers As New ModalAnswers()
+            f.Close()
+        End Using
         f.Dispose()
     End Sub
 
@@ -95,6 +98,16 @@ Public Class RecorderTests
             Assert.Equal("Panel", ch.name)
             Assert.Equal(100.0, ch.Rext1)
             Assert.Equal("CH 1 - Panel", f.groupCH1.Text)
+
+            ' Shown without a channel, Ok keeps the entries in a new configuration.
+            Using d As New frmChanConfig()
+                d.Show()
+                d.txtDescription.Text = "New"
+                d.inpRext1.Text = "100"
+                d.InpRext2.Text = "100"
+                d.cmdOk.PerformClick()
+                Assert.Equal("New", d.currentConfig.name)
+            End Using
         Finally
             CloseMain(f)
         End Try
@@ -244,6 +257,11 @@ Public Class RecorderTests
                          End Using
                          Channel(f, 0).enable = True
                          Channel(f, 1).enable = True
+                         Dim locked = IO.Path.GetTempFileName()
+                         Using lock = IO.File.Open(locked, FileMode.Open, FileAccess.ReadWrite, FileShare.None), answers As New ModalAnswers(SaveAs(f.DlgSaveFile, locked)) With {.MessageReply = DialogResult.Yes}
+                             f.cmdRecord.PerformClick()
+                             Assert.StartsWith("The log file cannot be written", answers.Messages.Last())
+                         End Using
 
                          Dim path = StartRecording(f)
                          Assert.True(WaitFor(Function() Records(f) >= 2))
@@ -263,7 +281,7 @@ Public Class RecorderTests
     <Fact>
     Public Sub Marker_LandsInOneRowWhileRecording()
         WithRecorder(Sub(f, board)
-                         f.inpMarker.Text = "heater on"
+                         f.inpMarker.Text = "heater ""A"", on"
                          Using answers As New ModalAnswers()
                              f.cmdInsert.PerformClick()
                              Assert.Equal({"Cannot insert data to the log: the datalogger is currently not recording"}, answers.Messages)
@@ -275,8 +293,8 @@ Public Class RecorderTests
                          Dim marked = Records(f) + 2
                          Assert.True(WaitFor(Function() Records(f) >= marked))
                          StopRecording(f)
-                         Dim remarks = IO.File.ReadAllLines(path).Skip(1).Select(Function(row) row.Split(","c).Last())
-                         Assert.Equal({"heater on"}, remarks.Where(Function(r) r <> ""))
+                         Dim remarks = IO.File.ReadAllLines(path).Skip(1).Select(Function(row) String.Join(",", row.Split(","c).Skip(6)))
+                         Assert.Equal({"""heater """"A"""", on"""}, remarks.Where(Function(r) r <> ""))
                      End Sub)
     End Sub
 
