@@ -411,18 +411,18 @@ Public Class K8055
 
             ' cacheDigitalInput
             Dim digitalDataValue As Integer
-            Dim digitalDataIsChanged As Integer
+            Dim digitalInputState As Integer
             Dim digitaldataChangedMask(MAX_DIGITAL_INPUTS) As Integer
 
             digitalDataValue = ReadAllDigital()
             For channel = 1 To K8055.MAX_DIGITAL_INPUTS
                 ' The bit state is held as an Integer, with True stored as -1. For a mask of 5 on
                 ' channel 3, 5 And 4 = 4 > 0, which gives -1.
-                digitalDataIsChanged = (digitalDataValue And 2 ^ (channel - 1)) > 0 'Bitmask aus Wert ermitteln
+                digitalInputState = (digitalDataValue And 2 ^ (channel - 1)) > 0 'Bitmask aus Wert ermitteln
                 ' The result is nonzero when the cached bit differs from the new one. From a fresh
                 ' cache, only the inputs that are set fire on the first tick.
-                digitaldataChangedMask(channel) = Not (digitalInputChannels(channel) = digitalDataIsChanged) 'Event-Trigger Variable umkehren (changed = true)
-                digitalInputChannels(channel) = digitalDataIsChanged ' Cache aktualisieren
+                digitaldataChangedMask(channel) = Not (digitalInputChannels(channel) = digitalInputState) 'Event-Trigger Variable umkehren (changed = true)
+                digitalInputChannels(channel) = digitalInputState ' Cache aktualisieren
             Next
 
             ' cacheAnalogInput
